@@ -123,6 +123,11 @@ Partial Public Class QSendMail
     End Sub
 
     Private Sub btFichero_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btFichero.Click
+        Dim dlgFichero As New OpenFileDialog
+        If dlgFichero.ShowDialog(Me) = DialogResult.OK Then
+            txtFile.Text = dlgFichero.FileName
+        End If
+        dlgFichero.Dispose()
     End Sub
 
     Private Sub btFichero_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles btFichero.MouseHover
