@@ -7,15 +7,11 @@ Public Class FindSQLServersTests
 
     <Fact>
     Sub PrimeraActivacionSinServidoresAvisaYCierra()
-        Dim aviso As String = Nothing
-        AlAbrirse("MessageBoxForm", Sub(f)
-                                        aviso = TextoDe(f)
-                                        Pulsar(f, "OK")
-                                    End Sub)
+        Dim aviso As Func(Of String) = Responder("OK")
         Dim frm As New frmFindSQL
         frm.Show()
         Assert.True(Esperar(Function() frm.IsDisposed))
-        Assert.Equal("No se encontraron servidores SQL", aviso)
+        Assert.Equal("No se encontraron servidores SQL", aviso())
         Assert.Equal(0, frm.cboServer.Items.Count)
     End Sub
 
@@ -36,13 +32,9 @@ Public Class FindSQLServersTests
     <Fact>
     Sub AceptarGuardaElServidorYReinicia()
         Registry.CurrentUser.DeleteSubKeyTree(Clave, False)
-        Dim pregunta As String = Nothing
-        AlAbrirse("MessageBoxForm", Sub(f)
-                                        pregunta = TextoDe(f)
-                                        Pulsar(f, "Yes")
-                                    End Sub)
+        Dim pregunta As Func(Of String) = Responder("Yes")
         AceptarServidor("SRV02")
-        Assert.StartsWith("No se encontró la clave 'HKCU\" & Clave & "'", pregunta)
+        Assert.StartsWith("No se encontró la clave 'HKCU\" & Clave & "'", pregunta())
         Assert.Equal("SRV02", Registry.CurrentUser.OpenSubKey(Clave).GetValue("Server"))
 
         Dim frm As frmFindSQL = AceptarServidor("SRV01\SQLEXPRESS")

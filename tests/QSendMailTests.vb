@@ -53,13 +53,9 @@ Public Class QSendMailTests
             EscribirCfg(servidor.Puerto)
             Using frm As New QSendMail
                 frm.Show()
-                Dim aviso As String = Nothing
-                AlAbrirse("MessageBoxForm", Sub(f)
-                                                aviso = TextoDe(f)
-                                                Pulsar(f, "OK")
-                                            End Sub)
+                Dim aviso As Func(Of String) = Responder("OK")
                 frm.Button1.PerformClick()
-                Assert.StartsWith("Error en el envio:", aviso)
+                Assert.StartsWith("Error en el envio:", aviso())
                 Assert.True(frm.Enabled)
             End Using
             Assert.Empty(servidor.Mensajes)

@@ -42,9 +42,15 @@ Module Ventanas
         Controles(dialogo).OfType(Of Button)().First(Function(b) b.Text = boton).PerformClick()
     End Sub
 
-    ' The message of a message box, which Mono keeps in a private field.
-    Function TextoDe(ByVal mensaje As Form) As String
-        Return CStr(mensaje.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(mensaje))
+    ' Answers the next message box of this process with the button of that text. What it gives back returns
+    ' the message, which Mono keeps in a private field, once it was answered.
+    Function Responder(ByVal boton As String) As Func(Of String)
+        Dim texto As String = Nothing
+        AlAbrirse("MessageBoxForm", Sub(f)
+                                        texto = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                        Pulsar(f, boton)
+                                    End Sub)
+        Return Function() texto
     End Function
 
 End Module
