@@ -32,9 +32,15 @@ Public Class FindSQLServersTests
     <Fact>
     Sub AceptarGuardaElServidorYReinicia()
         Registry.CurrentUser.DeleteSubKeyTree(Clave, False)
-        Dim pregunta As Func(Of String) = Responder("Yes")
-        AceptarServidor("SRV02")
+        ' Answered No, nothing is written and the system is not restarted.
+        Dim pregunta As Func(Of String) = Responder("No")
+        Assert.True(AceptarServidor("SRV03").IsDisposed)
         Assert.StartsWith("No se encontró la clave 'HKCU\" & Clave & "'", pregunta())
+        Assert.Null(Registry.CurrentUser.OpenSubKey(Clave))
+        Assert.False(Esperar(Function() File.Exists(Reinicio), 2))
+
+        Responder("Yes")
+        AceptarServidor("SRV02")
         Assert.Equal("SRV02", Registry.CurrentUser.OpenSubKey(Clave).GetValue("Server"))
 
         Dim frm As frmFindSQL = AceptarServidor("SRV01\SQLEXPRESS")

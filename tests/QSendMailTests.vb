@@ -82,10 +82,10 @@ Public Class QSendMailTests
         Assert.Equal(2626, leido.PORT)
         Assert.True(leido.SSL)
 
-        ' Without the alias the built-in account and host come back, and the port read before stays.
+        ' Without the alias all that was read stays, and the alias is the built-in one.
         EscribirCfg(2626, "<enablessl>true</enablessl>")
         Dim incompleto As New SMTPConfig
-        Assert.Equal({"sistemas@correo.example", "mail.correo.example", "Servidor de Documentos"}, {incompleto.USER, incompleto.HOST, incompleto.FROMALIAS})
+        Assert.Equal({"yo@localhost", "clave", "127.0.0.1", "Servidor de Documentos"}, {incompleto.USER, incompleto.PASS, incompleto.HOST, incompleto.FROMALIAS})
         Assert.Equal(2626, incompleto.PORT)
 
         File.Delete(Cfg)

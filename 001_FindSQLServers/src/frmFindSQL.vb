@@ -73,8 +73,10 @@ Public Class frmFindSQL
     End Sub
 
     Private Sub btAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAceptar.Click
-        SaveKey()
-        Reboot()
+        ' The restart applies the saved server, so it is asked for only when the value was written.
+        If SaveKey() Then
+            Reboot()
+        End If
         Me.Dispose()
     End Sub
 
@@ -85,7 +87,7 @@ Public Class frmFindSQL
         BloqueoForm(Me)
     End Sub
 
-    Private Sub SaveKey()
+    Private Function SaveKey() As Boolean
         Dim _Reg As Microsoft.Win32.RegistryKey
         Dim applicationName As String = "Software\VB and VBA Program Settings\" & _
                                         "QGIS\db"
@@ -94,21 +96,23 @@ Public Class frmFindSQL
         _Reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(applicationName, True)
         If _Reg IsNot Nothing Then
             _Reg.SetValue(keyName, cboServer.Text, Microsoft.Win32.RegistryValueKind.String)
+            _Reg.Close()
         Else
             If MessageBox.Show(String.Format _
                     ("No se encontró la clave 'HKCU\{0}'. Desea crearla?", applicationName), "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 CrearKey()
                 ' The repeat call finds the new key and writes the value.
-                SaveKey()
+                Return SaveKey()
             End If
-            Exit Sub
+            Return False
         End If
-    End Sub
+        Return True
+    End Function
 
     Private Sub CrearKey()
         Dim applicationName As String = "Software\VB and VBA Program Settings\" & _
                                         "QGIS\db"
-        Microsoft.Win32.Registry.CurrentUser.CreateSubKey(applicationName)
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey(applicationName).Close()
     End Sub
 
     Private Sub Reboot()

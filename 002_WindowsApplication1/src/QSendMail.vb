@@ -54,8 +54,13 @@ Partial Public Class QSendMail
                 _Mail.Attachments.Add(_attachment)
             End If
 
-            client.Send(_Mail)
-            _Mail.Dispose()
+            ' Disposing the message releases the attached file, also when the send fails.
+            Try
+                client.Send(_Mail)
+            Finally
+                _Mail.Dispose()
+                client.Dispose()
+            End Try
             client = Nothing
 
             MsgBox("Mensaje enviado", MsgBoxStyle.Information, "MIVOTRA SendMail")
@@ -217,9 +222,10 @@ Public Class SMTPConfig
 
         Dim elFROMALIAS As XName = nsDefault.GetName("emailfromalias")
 
-        _USER = ""
-        _PASS = ""
-        _HOST = ""
+        ' Nothing marks a value not read from cfg.xml.
+        _USER = Nothing
+        _PASS = Nothing
+        _HOST = Nothing
         _PORT = 25
         _SSL = False
         _FROMALIAS = "Servidor de Documentos"
@@ -244,8 +250,8 @@ Public Class SMTPConfig
 
 
         ' If cfg.xml is found but any element is missing or unreadable, the exception lands in
-        ' Catch. The port, SSL and alias values read before the failure are kept; user, password
-        ' and host are replaced by the built-in ones.
+        ' Catch. The values read before the failure are kept; a user, password or host not read
+        ' takes the built-in one.
         If szPath.Length > 1 Then
             Try
                 myDoc = XDocument.Load(szPath)
@@ -259,9 +265,9 @@ Public Class SMTPConfig
                 _FROMALIAS = myDoc.Element(nsSETTINGS).Element(elFROMALIAS).Value
                 myDoc = Nothing
             Catch ex As Exception
-                _USER = "sistemas@correo.example"
-                _PASS = "YOUR_SMTP_PASSWORD"
-                _HOST = "mail.correo.example"
+                If _USER Is Nothing Then _USER = "sistemas@correo.example"
+                If _PASS Is Nothing Then _PASS = "YOUR_SMTP_PASSWORD"
+                If _HOST Is Nothing Then _HOST = "mail.correo.example"
 
             End Try
         Else
