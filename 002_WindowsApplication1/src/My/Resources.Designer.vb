@@ -8,8 +8,6 @@ Namespace My.Resources
 
         Private resourceMan As Global.System.Resources.ResourceManager
 
-        Private resourceCulture As Global.System.Globalization.CultureInfo
-
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
         Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
@@ -20,31 +18,21 @@ Namespace My.Resources
             End Get
         End Property
 
-        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Friend Property Culture() As Global.System.Globalization.CultureInfo
-            Get
-                Return resourceCulture
-            End Get
-            Set
-                resourceCulture = value
-            End Set
-        End Property
-
         Friend ReadOnly Property Copia_de_Outlook_083() As System.Drawing.Bitmap
             Get
-                Return CType(ResourceManager.GetObject("Copia_de_Outlook_083", resourceCulture), System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Copia_de_Outlook_083"), System.Drawing.Bitmap)
             End Get
         End Property
 
         Friend ReadOnly Property Copia_de_Outlook_084() As System.Drawing.Bitmap
             Get
-                Return CType(ResourceManager.GetObject("Copia_de_Outlook_084", resourceCulture), System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("Copia_de_Outlook_084"), System.Drawing.Bitmap)
             End Get
         End Property
 
         Friend ReadOnly Property carpeta20() As System.Drawing.Bitmap
             Get
-                Return CType(ResourceManager.GetObject("carpeta20", resourceCulture), System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("carpeta20"), System.Drawing.Bitmap)
             End Get
         End Property
     End Module
