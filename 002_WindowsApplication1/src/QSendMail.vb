@@ -36,7 +36,6 @@ Partial Public Class QSendMail
             _Mail.SubjectEncoding = Encoding.UTF8
             _Mail.BodyEncoding = Encoding.UTF8
             _Mail.IsBodyHtml = True
-            _Mail.IsBodyHtml = True
 
 
             ' The sender address is the login account, so From always matches the credentials. The
