@@ -45,7 +45,7 @@ Partial Public Class QSendMail
             ' MailAddress throws on an empty or malformed recipient; the Catch below reports it.
             _Mail.To.Add(New MailAddress(Me.txtTO.Text.Trim(), String.Empty))
 
-            _Mail.Body = String.Format("{0}", Me.txtBody.Text.Trim)
+            _Mail.Body = Me.txtBody.Text.Trim
 
             ' If the file does not exist, the mail is still sent with no attachment.
             If Me.txtFile.Text.Length > 6 AndAlso System.IO.File.Exists(Me.txtFile.Text.Trim()) Then
@@ -100,7 +100,7 @@ Partial Public Class QSendMail
         Dim i As Int16
         szCmd = Command()
 
-        alCmd = szCmd.Split(CChar("&"))
+        alCmd = szCmd.Split("&"c)
         ' Each index fills its own field, so the order is irrelevant. Parts past index 2 are
         ' ignored.
         For i = CShort(alCmd.Length - 1) To 0 Step -1
