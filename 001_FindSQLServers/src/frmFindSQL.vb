@@ -8,15 +8,15 @@ Public Class frmFindSQL
     ''' <summary>
     ''' Each call flips the state, so calls must come in pairs.
     ''' </summary>
-    Public Sub BloqueoForm(ByRef e As System.Windows.Forms.Form)
-        If e.Enabled Then
-            e.Enabled = False
-            e.Cursor = Cursors.WaitCursor
-            e.Refresh()
+    Public Sub BloqueoForm(ByRef frm As System.Windows.Forms.Form)
+        If frm.Enabled Then
+            frm.Enabled = False
+            frm.Cursor = Cursors.WaitCursor
+            frm.Refresh()
         Else
-            e.Enabled = True
-            e.Cursor = Cursors.Default
-            e.Refresh()
+            frm.Enabled = True
+            frm.Cursor = Cursors.Default
+            frm.Refresh()
         End If
     End Sub
 
