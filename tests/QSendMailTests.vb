@@ -66,7 +66,7 @@ Public Class QSendMailTests
     Sub CancelarTerminaSinEnviar()
         Using servidor As New ServidorSMTP
             EscribirCfg(servidor.Puerto)
-            Using proceso As Process = Iniciar("&ana@example.com&Factura")
+            Using proceso As Process = Iniciar("ninguno.txt&ana@example.com&Factura")
                 Tecla(Titulo, "Escape")
                 Assert.True(proceso.WaitForExit(30000))
             End Using
